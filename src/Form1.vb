@@ -1,0 +1,146 @@
+Imports System.IO
+Public Class Form1
+
+    Private getdir As String
+    Private getdir2 As String
+    Private getdir3 As String
+    Private getdir4 As String
+
+    ''' <summary>
+    ''' Settings hold placeholder strings until a real path is stored, and each placeholder is
+    ''' swapped for a computed default. Assigning Text fires TextChanged, which saves, so the
+    ''' resolved path replaces the placeholder in settings on the first run.
+    ''' </summary>
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Text1.Text = My.Settings.obpath
+        Me.Text2.Text = My.Settings.ispath
+        Me.Text4.Text = My.Settings.inipath
+        ' This is an exact text match, so a stored path equal to the placeholder is also replaced.
+        If Text1.Text = "CurDir()" Then
+            Text1.Text = CurDir()
+        Else
+            Text1.Text = My.Settings.obpath
+        End If
+        If Text2.Text = "CurDir2" Then
+            Text2.Text = CurDir()
+        Else
+            Text2.Text = My.Settings.ispath
+        End If
+        If Text4.Text = "savedir" Then
+            Text4.Text = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\My Games\Oblivion"
+        Else
+            Text4.Text = My.Settings.inipath
+        End If
+
+        ' Text3 has no placeholder, so an unset OCMpath is shown as stored.
+        Me.Text3.Text = My.Settings.OCMpath
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Dim MYNT As New myprocess.MyProcess()
+        MYNT.PrintDoc()
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Dim MYNT2 As New myprocess.MyProcess2()
+        MYNT2.PrintDoc()
+    End Sub
+
+    ''' <summary>
+    ''' This handles Button3 ("Launch OBMM"). Handler names and button numbers differ here, and only
+    ''' the Handles clause decides which button runs which process.
+    ''' </summary>
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        Dim MYNT5 As New myprocess.MyProcess5()
+        MYNT5.PrintDoc()
+    End Sub
+
+    ''' <summary>
+    ''' This handles Button4, the ini backup button.
+    ''' </summary>
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        Dim MYNT6 As New myprocess.Test()
+        MYNT6.Main()
+    End Sub
+
+    ''' <summary>
+    ''' This handles Button5.
+    ''' </summary>
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        Dim MYNT3 As New myprocess.MyProcess3()
+        MYNT3.PrintDoc()
+    End Sub
+
+    ''' <summary>
+    ''' This handles Button6.
+    ''' </summary>
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        Dim MYNT4 As New myprocess.MyProcess4()
+        MYNT4.PrintDoc()
+    End Sub
+
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+        getdir = BrowseDirectorysOnly.BrowseForFolder(Me, "Select A Directory", (Me.Text1.Text))
+        ' An empty result keeps the current path. Len treats Nothing as 0, so Nothing is covered
+        ' too.
+        If Len(getdir) = 0 Then Exit Sub
+        Text1.Text = getdir
+    End Sub
+
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
+        getdir2 = BrowseDirectorysOnly2.BrowseForFolder2(Me, "Select A Directory", (Me.Text2.Text))
+        If Len(getdir2) = 0 Then Exit Sub
+        Text2.Text = getdir2
+    End Sub
+
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
+        getdir3 = BrowseDirectorysOnly3.BrowseForFolder3(Me, "Select A Directory", (Me.Text3.Text))
+        If Len(getdir3) = 0 Then Exit Sub
+        Text3.Text = getdir3
+    End Sub
+
+    ''' <summary>
+    ''' This runs on every keystroke and on assignment from code, so each change is written to
+    ''' settings at once.
+    ''' </summary>
+    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text1.TextChanged
+        My.Settings.obpath = Me.Text1.Text
+        My.Settings.Save()
+    End Sub
+
+    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text2.TextChanged
+        My.Settings.ispath = Me.Text2.Text
+        My.Settings.Save()
+    End Sub
+
+    Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text3.TextChanged
+        My.Settings.OCMpath = Me.Text3.Text
+        My.Settings.Save()
+    End Sub
+
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
+        Dim MYNT10 As New myprocess.MyProcess10()
+        MYNT10.PrintDoc()
+    End Sub
+
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
+        Dim MYNT11 As New myprocess.MyProcess11()
+        MYNT11.PrintDoc()
+    End Sub
+
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
+        Dim MYNT12 As New myprocess.MyProcess12()
+        MYNT12.PrintDoc()
+    End Sub
+
+    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
+        getdir4 = BrowseDirectorysOnly4.BrowseForFolder4(Me, "Select A Directory", (Me.Text4.Text))
+        If Len(getdir4) = 0 Then Exit Sub
+        Text4.Text = getdir4
+    End Sub
+
+    Private Sub Text4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text4.TextChanged
+        My.Settings.inipath = Me.Text4.Text
+        My.Settings.Save()
+    End Sub
+End Class

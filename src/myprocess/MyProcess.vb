@@ -1,0 +1,114 @@
+Imports System.ComponentModel
+Namespace myprocess
+Public Class MyProcess
+    Private ERROR_FILE_NOT_FOUND As Integer = 2
+
+    Private ERROR_ACCESS_DENIED As Integer = 5
+    Public Sub PrintDoc()
+        Dim process1 As Process = New Process()
+        Try
+            Dim x As String = Form1.Text1.Text
+            process1.StartInfo.FileName = x + "\obse_loader.exe"
+            process1.StartInfo.CreateNoWindow = False
+            process1.Start()
+            End
+
+        Catch ex As Win32Exception
+            If (ex.NativeErrorCode = ERROR_FILE_NOT_FOUND) Then
+                MsgBox(ex.Message &
+                    ". Check the file path and that you have the program installed.")
+            ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
+                MsgBox(ex.Message &
+                    ". You do not have permission to access this file.")
+            End If
+        End Try
+    End Sub
+    Public Shared Sub Main()
+        Dim myProcesses As MyProcess = New MyProcess()
+        myProcesses.PrintDoc()
+    End Sub
+End Class
+
+Public Class MyProcess10
+    Private ERROR_FILE_NOT_FOUND As Integer = 2
+
+    Private ERROR_ACCESS_DENIED As Integer = 5
+    Public Sub PrintDoc()
+        Dim process1 As Process = New Process()
+        Try
+            Dim x As String = Form1.Text2.Text
+            process1.StartInfo.FileName = x + "\incrementalsaver.exe"
+            process1.StartInfo.CreateNoWindow = False
+            process1.Start()
+        Catch ex As Win32Exception
+            If (ex.NativeErrorCode = ERROR_FILE_NOT_FOUND) Then
+                MsgBox(ex.Message &
+                    ". Check the file path and that you have the program installed.")
+            ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
+                MsgBox(ex.Message &
+                    ". You do not have permission to access this file.")
+            End If
+        End Try
+    End Sub
+    Public Shared Sub Main()
+        Dim myProcesses As MyProcess10 = New MyProcess10()
+        myProcesses.PrintDoc()
+    End Sub
+End Class
+Public Class MyProcess11
+    Private ERROR_FILE_NOT_FOUND As Integer = 2
+
+    Private ERROR_ACCESS_DENIED As Integer = 5
+    Public Sub PrintDoc()
+        Dim process1 As Process = New Process()
+        Try
+            Dim x As String = Form1.Text3.Text
+            process1.StartInfo.FileName = x + "\OblivionCharacterManager.exe"
+            process1.StartInfo.CreateNoWindow = False
+            process1.Start()
+        Catch ex As Win32Exception
+            If (ex.NativeErrorCode = ERROR_FILE_NOT_FOUND) Then
+                MsgBox(ex.Message &
+                    ". Check the file path and that you have the program installed.")
+            ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
+                MsgBox(ex.Message &
+                    ". You do not have permission to access this file.")
+            End If
+        End Try
+    End Sub
+    Public Shared Sub Main()
+        Dim myProcesses As MyProcess11 = New MyProcess11()
+        myProcesses.PrintDoc()
+    End Sub
+End Class
+
+Public Class MyProcess12
+    Private ERROR_FILE_NOT_FOUND As Integer = 2
+
+    Private ERROR_ACCESS_DENIED As Integer = 5
+    Public Sub PrintDoc()
+        Dim process1 As Process = New Process()
+        Try
+            Dim x As String = Form1.Text1.Text
+            process1.StartInfo.FileName = x + "\OblivionLauncher.exe"
+            process1.StartInfo.CreateNoWindow = False
+            process1.Start()
+            End
+
+        Catch ex As Win32Exception
+            If (ex.NativeErrorCode = ERROR_FILE_NOT_FOUND) Then
+                MsgBox(ex.Message &
+                    ". Check the file path and that you have the program installed.")
+            ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
+                MsgBox(ex.Message &
+                    ". You do not have permission to access this file.")
+            End If
+        End Try
+    End Sub
+
+    Public Shared Sub Main()
+        Dim myProcesses As MyProcess12 = New MyProcess12()
+        myProcesses.PrintDoc()
+    End Sub
+End Class
+End Namespace
