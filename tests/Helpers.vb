@@ -43,6 +43,22 @@ Module Helpers
         Return Process.Start(start)
     End Function
 
+    ''' <summary>Waits up to a minute for condition, and returns whether it came true.</summary>
+    Function WaitFor(condition As Func(Of Boolean)) As Boolean
+        Dim deadline As DateTime = DateTime.UtcNow.AddMinutes(1)
+        Do Until condition()
+            If DateTime.UtcNow > deadline Then Return False
+            Threading.Thread.Sleep(100)
+        Loop
+        Return True
+    End Function
+
+    ''' <summary>The programs that the stand-ins recorded in log, once one has.</summary>
+    Function StandInsStarted(log As String) As String()
+        WaitFor(Function() File.Exists(log) AndAlso New FileInfo(log).Length > 0)
+        Return If(File.Exists(log), File.ReadAllLines(log), {})
+    End Function
+
     ''' <summary>Runs action, closing each message box it shows, and returns their messages.</summary>
     Function MessagesShownBy(action As Action) As List(Of String)
         Dim messages As New List(Of String)

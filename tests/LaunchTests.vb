@@ -7,12 +7,7 @@ Public Class LaunchTests
             Assert.True(child.WaitForExit(60000), "the launcher did not end")
             Assert.Equal(0, child.ExitCode)
         End Using
-        Dim log As String = Path.Combine(home, "started.log")
-        Dim deadline As DateTime = DateTime.UtcNow.AddSeconds(20)
-        Do Until File.Exists(log) OrElse DateTime.UtcNow > deadline
-            Threading.Thread.Sleep(100)
-        Loop
-        Assert.Equal({"obse_loader.exe"}, File.ReadAllLines(log))
+        Assert.Equal({"obse_loader.exe"}, StandInsStarted(Path.Combine(home, "started.log")))
     End Sub
 
     <Fact>
@@ -21,12 +16,8 @@ Public Class LaunchTests
         Environment.SetEnvironmentVariable("OBLIVION_STAND_IN_LOG", log)
         Launcher.Text2.Text = StandInFolder()
         Dim messages As List(Of String) = MessagesShownBy(Sub() Call New vbobse.myprocess.MyProcess10().PrintDoc())
-        Dim deadline As DateTime = DateTime.UtcNow.AddSeconds(20)
-        Do Until File.Exists(log) OrElse DateTime.UtcNow > deadline
-            Threading.Thread.Sleep(100)
-        Loop
         Assert.Empty(messages)
-        Assert.Equal({"incrementalsaver.exe"}, File.ReadAllLines(log))
+        Assert.Equal({"incrementalsaver.exe"}, StandInsStarted(log))
     End Sub
 
     <Fact>

@@ -3,25 +3,24 @@ Imports System.Xml.Linq
 Public Class StartTests
 
     ''' <summary>
-    ''' Starts vbobse.exe in folder and returns its saved settings once Form1_Load has saved them
-    ''' and user.config has stood still for a second.
+    ''' Starts vbobse.exe in folder and returns the settings that it saved, once Form1_Load's saves,
+    ''' one for each box it fills, have stopped for a second.
     ''' </summary>
     Private Function SettingsAfterStart(folder As String, home As String) As Dictionary(Of String, String)
-        Dim config As String = Path.Combine(home, ".local", "share")
-        Dim before As DateTime = Directory.GetFiles(config, "user.config", SearchOption.AllDirectories).Select(Function(f) File.GetLastWriteTimeUtc(f)).DefaultIfEmpty().Max()
+        Dim configs As String = Path.Combine(home, ".local", "share")
+        Dim lastSaved As Func(Of DateTime) = Function() Directory.GetFiles(configs, "user.config", SearchOption.AllDirectories).Select(AddressOf File.GetLastWriteTimeUtc).DefaultIfEmpty().Max()
+        Dim before As DateTime = lastSaved()
         Using launcher As Process = StartMono("vbobse.exe", "", folder, home)
-            Dim written As DateTime = before, stillSince As DateTime = DateTime.UtcNow
-            Dim deadline As DateTime = DateTime.UtcNow.AddSeconds(60)
-            Do While written = before OrElse DateTime.UtcNow - stillSince < TimeSpan.FromSeconds(1)
-                Assert.True(DateTime.UtcNow < deadline, "the launcher saved no settings")
-                Threading.Thread.Sleep(100)
-                Dim now As DateTime = Directory.GetFiles(config, "user.config", SearchOption.AllDirectories).Select(Function(f) File.GetLastWriteTimeUtc(f)).DefaultIfEmpty().Max()
-                If now <> written Then written = now : stillSince = DateTime.UtcNow
-            Loop
+            Assert.True(WaitFor(Function() lastSaved() <> before), "the launcher saved no settings")
+            Dim saved As DateTime
+            Do
+                saved = lastSaved()
+                Threading.Thread.Sleep(1000)
+            Loop Until lastSaved() = saved
             launcher.Kill()
         End Using
-        Dim saved As XDocument = XDocument.Load(Directory.GetFiles(config, "user.config", SearchOption.AllDirectories).Single())
-        Return saved.Descendants("setting").ToDictionary(Function(s) s.Attribute("name").Value, Function(s) s.Element("value").Value)
+        Dim config As XDocument = XDocument.Load(Directory.GetFiles(configs, "user.config", SearchOption.AllDirectories).Single())
+        Return config.Descendants("setting").ToDictionary(Function(s) s.Attribute("name").Value, Function(s) s.Element("value").Value)
     End Function
 
     <Fact>
