@@ -59,7 +59,10 @@ Module Helpers
         Return If(File.Exists(log), File.ReadAllLines(log), {})
     End Function
 
-    ''' <summary>Runs action, closing each message box it shows, and returns their messages.</summary>
+    ''' <summary>
+    ''' Runs action, closing each message box it shows, and returns their messages: Mono's message
+    ''' box paints its message, which it keeps in its field msgbox_text.
+    ''' </summary>
     Function MessagesShownBy(action As Action) As List(Of String)
         Dim messages As New List(Of String)
         Using closer As New Timer With {.Interval = 100}
