@@ -7,7 +7,7 @@ Public Class BackupTests
         Launcher.Text4.Text = folder
         Dim messages As List(Of String) = MessagesShownBy(Sub() Call New vbobse.myprocess.Test().Main())
         Assert.Equal({"Oblivion.ini Backed Up"}, messages)
-        Assert.Equal("[General]", File.ReadAllText(folder & DateString() & "Oblivion.obsebak"))
+        Assert.Equal("[General]", File.ReadAllText(Path.Combine(folder, DateString() & "Oblivion.obsebak")))
     End Sub
 
     <Fact>
@@ -16,6 +16,6 @@ Public Class BackupTests
         Launcher.Text4.Text = folder
         Dim messages As List(Of String) = MessagesShownBy(Sub() Call New vbobse.myprocess.Test().Main())
         Assert.Equal({"Whoops Copy failed check the paths"}, messages)
-        Assert.False(File.Exists(folder & DateString() & "Oblivion.obsebak"))
+        Assert.False(File.Exists(Path.Combine(folder, DateString() & "Oblivion.obsebak")))
     End Sub
 End Class

@@ -8,7 +8,7 @@ Public Class Test
         endPath = Form1.Text4.Text & "\Oblivion.ini"
         Dim curr_date As String = DateString()
         Dim curr_time As String = TimeString()
-        Dim savepath As String = Form1.Text4.Text & curr_date & "Oblivion.obsebak"
+        Dim savepath As String = Form1.Text4.Text & "\" & curr_date & "Oblivion.obsebak"
 
 
         Try
