@@ -20,6 +20,8 @@ Public Class MyProcess
             ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
                 MsgBox(ex.Message &
                     ". You do not have permission to access this file.")
+            Else
+                MsgBox(ex.Message)
             End If
         End Try
     End Sub
@@ -47,6 +49,8 @@ Public Class MyProcess10
             ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
                 MsgBox(ex.Message &
                     ". You do not have permission to access this file.")
+            Else
+                MsgBox(ex.Message)
             End If
         End Try
     End Sub
@@ -73,6 +77,8 @@ Public Class MyProcess11
             ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
                 MsgBox(ex.Message &
                     ". You do not have permission to access this file.")
+            Else
+                MsgBox(ex.Message)
             End If
         End Try
     End Sub
@@ -102,6 +108,8 @@ Public Class MyProcess12
             ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
                 MsgBox(ex.Message &
                     ". You do not have permission to access this file.")
+            Else
+                MsgBox(ex.Message)
             End If
         End Try
     End Sub

@@ -20,6 +20,8 @@ Public Class MyProcess2
             ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
                 MsgBox(ex.Message &
                     ". You do not have permission to access this file.")
+            Else
+                MsgBox(ex.Message)
             End If
         End Try
     End Sub
@@ -49,6 +51,8 @@ Public Class MyProcess3
             ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
                 MsgBox(ex.Message &
                     ". You do not have permission to access this file.")
+            Else
+                MsgBox(ex.Message)
             End If
         End Try
     End Sub
@@ -78,6 +82,8 @@ Public Class MyProcess4
             ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
                 MsgBox(ex.Message &
                     ". You do not have permission to access this file.")
+            Else
+                MsgBox(ex.Message)
             End If
         End Try
     End Sub
@@ -107,6 +113,8 @@ Public Class MyProcess5
             ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
                 MsgBox(ex.Message &
                     ". You do not have permission to access this file.")
+            Else
+                MsgBox(ex.Message)
             End If
         End Try
     End Sub
