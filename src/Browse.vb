@@ -36,7 +36,7 @@ Module BrowseDirectorysOnly
     Private Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As Int32, ByVal wMsg As Int32, ByVal wParam As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lParam As String) As Int32
     Private Declare Function SHBrowseForFolder Lib "shell32" (ByRef lpbi As BrowseInfo) As Int32
     Private Declare Function SHGetPathFromIDList Lib "shell32" (ByVal pidList As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpBuffer As String) As Int32
-    Private Declare Function lstrcat Lib "kernel32" Alias "lstrcatA" (<MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpString1 As String, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpString2 As String) As Int32
+    Private Declare Function lstrcat Lib "kernel32" Alias "lstrcatA" (ByVal lpString1 As IntPtr, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpString2 As String) As Int32
     Private m_CurrentDirectory As String
    
     ''' <summary>
@@ -50,15 +50,17 @@ Module BrowseDirectorysOnly
         ' the dialog as a null-ended string.
         m_CurrentDirectory = StartDir & Chr(0)
         Dim sBuf As String = "Browse For The Oblivion Folder"
+        Dim pTitle As IntPtr = Marshal.StringToHGlobalAnsi(sBuf)
         Dim udtBI As BrowseInfo
         udtBI.hWndOwner = owner.Handle.ToInt32()
         With udtBI
-            .lpszTitle = lstrcat(sBuf, "")
+            .lpszTitle = lstrcat(pTitle, "")
             ' Each flag is a separate bit (1, 2 and 4), so adding them is the same as combining
             ' them with Or and gives 7.
             .ulFlags = BIF_RETURNONLYFSDIRS + BIF_STATUSTEXT + BIF_DONTGOBELOWDOMAIN
         End With
         lpIDList = SHBrowseForFolder(udtBI)
+        Marshal.FreeHGlobal(pTitle)
         ' A nonzero item ID list means the user picked a folder. Zero means the dialog was
         ' cancelled, so an empty string is returned and the saved setting is left unchanged.
         If lpIDList Then
@@ -141,7 +143,7 @@ Module BrowseDirectorysOnly2
     Private Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As Int32, ByVal wMsg As Int32, ByVal wParam As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lParam As String) As Int32
     Private Declare Function SHBrowseForFolder Lib "shell32" (ByRef lpbi As BrowseInfo) As Int32
     Private Declare Function SHGetPathFromIDList Lib "shell32" (ByVal pidList As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpBuffer As String) As Int32
-    Private Declare Function lstrcat Lib "kernel32" Alias "lstrcatA" (<MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpString1 As String, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpString2 As String) As Int32
+    Private Declare Function lstrcat Lib "kernel32" Alias "lstrcatA" (ByVal lpString1 As IntPtr, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpString2 As String) As Int32
     Private m_CurrentDirectory As String
 
     ''' <summary>
@@ -153,13 +155,15 @@ Module BrowseDirectorysOnly2
         Dim sTemp As String
         m_CurrentDirectory = StartDir & Chr(0)
         Dim sBuf As String = "Browse For The Icr Save Program Folder"
+        Dim pTitle As IntPtr = Marshal.StringToHGlobalAnsi(sBuf)
         Dim udtBI As BrowseInfo
         udtBI.hWndOwner = owner.Handle.ToInt32()
         With udtBI
-            .lpszTitle = lstrcat(sBuf, "")
+            .lpszTitle = lstrcat(pTitle, "")
             .ulFlags = BIF_RETURNONLYFSDIRS + BIF_STATUSTEXT + BIF_DONTGOBELOWDOMAIN
         End With
         lpIDList = SHBrowseForFolder(udtBI)
+        Marshal.FreeHGlobal(pTitle)
         If lpIDList Then
             sTemp = Space(MAX_PATH)
             SHGetPathFromIDList(lpIDList, sTemp)
@@ -219,7 +223,7 @@ Module BrowseDirectorysOnly3
     Private Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As Int32, ByVal wMsg As Int32, ByVal wParam As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lParam As String) As Int32
     Private Declare Function SHBrowseForFolder Lib "shell32" (ByRef lpbi As BrowseInfo) As Int32
     Private Declare Function SHGetPathFromIDList Lib "shell32" (ByVal pidList As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpBuffer As String) As Int32
-    Private Declare Function lstrcat Lib "kernel32" Alias "lstrcatA" (<MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpString1 As String, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpString2 As String) As Int32
+    Private Declare Function lstrcat Lib "kernel32" Alias "lstrcatA" (ByVal lpString1 As IntPtr, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpString2 As String) As Int32
     Private m_CurrentDirectory As String
 
     ''' <summary>
@@ -231,13 +235,15 @@ Module BrowseDirectorysOnly3
         Dim sTemp As String
         m_CurrentDirectory = StartDir & Chr(0)
         Dim sBuf As String = "Browse For Folder"
+        Dim pTitle As IntPtr = Marshal.StringToHGlobalAnsi(sBuf)
         Dim udtBI As BrowseInfo
         udtBI.hWndOwner = owner.Handle.ToInt32()
         With udtBI
-            .lpszTitle = lstrcat(sBuf, "")
+            .lpszTitle = lstrcat(pTitle, "")
             .ulFlags = BIF_RETURNONLYFSDIRS + BIF_STATUSTEXT + BIF_DONTGOBELOWDOMAIN
         End With
         lpIDList = SHBrowseForFolder(udtBI)
+        Marshal.FreeHGlobal(pTitle)
         If lpIDList Then
             sTemp = Space(MAX_PATH)
             SHGetPathFromIDList(lpIDList, sTemp)

@@ -18,7 +18,7 @@ Module BrowseDirectorysOnly4
     Private Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As String) As Integer
     Private Declare Function SHBrowseForFolder Lib "shell32" (ByRef lpbi As BrowseInfo) As Integer
     Private Declare Function SHGetPathFromIDList Lib "shell32" (ByVal pidList As Integer, ByVal lpBuffer As String) As Integer
-    Private Declare Function lstrcat Lib "kernel32" Alias "lstrcatA" (ByVal lpString1 As String, ByVal lpString2 As String) As Integer
+    Private Declare Function lstrcat Lib "kernel32" Alias "lstrcatA" (ByVal lpString1 As IntPtr, ByVal lpString2 As String) As Integer
 
     Private Structure BrowseInfo
         Dim hWndOwner As Integer
@@ -40,17 +40,20 @@ Module BrowseDirectorysOnly4
         Dim szTitle As String
         Dim sBuffer As String
         Dim sPath As String
+        Dim pTitle As IntPtr
 
         m_CurrentDirectory = StartDir & Chr(0)
 
         szTitle = "Browse For Folder"
+        pTitle = Marshal.StringToHGlobalAnsi(szTitle)
 
 
         With bi
             .hWndOwner = owner.Handle.ToInt32
-            .lpszTitle = lstrcat(szTitle, "")
+            .lpszTitle = lstrcat(pTitle, "")
             .ulFlags = BIF_STATUSTEXT Or BIF_DONTGOBELOWDOMAIN Or BIF_RETURNONLYFSDIRS
             lpIDList = SHBrowseForFolder(bi)
+            Marshal.FreeHGlobal(pTitle)
             If (lpIDList) Then
                 sBuffer = Space(MAX_PATH)
                 SHGetPathFromIDList(lpIDList, sBuffer)
