@@ -119,4 +119,128 @@ Public Class MyProcess12
         myProcesses.PrintDoc()
     End Sub
 End Class
+
+Public Class MyProcess2
+    Private ERROR_FILE_NOT_FOUND As Integer = 2
+
+    Private ERROR_ACCESS_DENIED As Integer = 5
+    Public Sub PrintDoc()
+        Dim process1 As Process = New Process()
+        Try
+            Dim x As String = Form1.Text1.Text
+            process1.StartInfo.FileName = x + "\Oblivion.exe"
+            process1.StartInfo.CreateNoWindow = False
+            process1.Start()
+            End
+
+        Catch ex As Win32Exception
+            If (ex.NativeErrorCode = ERROR_FILE_NOT_FOUND) Then
+                MsgBox(ex.Message &
+                    ". Check the file path and that you have the program installed.")
+            ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
+                MsgBox(ex.Message &
+                    ". You do not have permission to access this file.")
+            Else
+                MsgBox(ex.Message)
+            End If
+        End Try
+    End Sub
+    Public Shared Sub Main()
+        Dim myProcesses As MyProcess2 = New MyProcess2()
+        myProcesses.PrintDoc()
+    End Sub
+End Class
+
+Public Class MyProcess3
+    Private ERROR_FILE_NOT_FOUND As Integer = 2
+
+    Private ERROR_ACCESS_DENIED As Integer = 5
+    Public Sub PrintDoc()
+        Dim process1 As Process = New Process()
+        Try
+            Dim x As String = Form1.Text1.Text
+            process1.StartInfo.FileName = x + "\csobse.bat"
+            process1.StartInfo.CreateNoWindow = False
+            process1.Start()
+            End
+
+        Catch ex As Win32Exception
+            If (ex.NativeErrorCode = ERROR_FILE_NOT_FOUND) Then
+                MsgBox(ex.Message &
+                    ". Check the file path and that you have the program installed.")
+            ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
+                MsgBox(ex.Message &
+                    ". You do not have permission to access this file.")
+            Else
+                MsgBox(ex.Message)
+            End If
+        End Try
+    End Sub
+    Public Shared Sub Main()
+        Dim myProcesses As MyProcess3 = New MyProcess3()
+        myProcesses.PrintDoc()
+    End Sub
+End Class
+
+Public Class MyProcess4
+    Private ERROR_FILE_NOT_FOUND As Integer = 2
+
+    Private ERROR_ACCESS_DENIED As Integer = 5
+    Public Sub PrintDoc()
+        Dim process1 As Process = New Process()
+        Try
+            Dim x As String = Form1.Text1.Text
+            process1.StartInfo.FileName = x + "\TESConstructionSet.exe"
+            process1.StartInfo.CreateNoWindow = False
+            process1.Start()
+            End
+
+        Catch ex As Win32Exception
+            If (ex.NativeErrorCode = ERROR_FILE_NOT_FOUND) Then
+                MsgBox(ex.Message &
+                    ". Check the file path and that you have the program installed.")
+            ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
+                MsgBox(ex.Message &
+                    ". You do not have permission to access this file.")
+            Else
+                MsgBox(ex.Message)
+            End If
+        End Try
+    End Sub
+    Public Shared Sub Main()
+        Dim myProcesses As MyProcess4 = New MyProcess4()
+        myProcesses.PrintDoc()
+    End Sub
+End Class
+
+Public Class MyProcess5
+    Private ERROR_FILE_NOT_FOUND As Integer = 2
+
+    Private ERROR_ACCESS_DENIED As Integer = 5
+    Public Sub PrintDoc()
+        Dim process1 As Process = New Process()
+        Try
+            Dim x As String = Form1.Text1.Text
+            process1.StartInfo.FileName = x + "\OblivionModManager.exe"
+            process1.StartInfo.CreateNoWindow = False
+            process1.Start()
+            End
+
+        Catch ex As Win32Exception
+            If (ex.NativeErrorCode = ERROR_FILE_NOT_FOUND) Then
+                MsgBox(ex.Message &
+                    ". Check the file path and that you have the program installed.")
+            ElseIf (ex.NativeErrorCode = ERROR_ACCESS_DENIED) Then
+                MsgBox(ex.Message &
+                    ". You do not have permission to access this file.")
+            Else
+                MsgBox(ex.Message)
+            End If
+        End Try
+    End Sub
+    Public Shared Sub Main()
+        Dim myProcesses As MyProcess5 = New MyProcess5()
+        myProcesses.PrintDoc()
+    End Sub
+End Class
 End Namespace
