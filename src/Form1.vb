@@ -37,46 +37,39 @@ Public Class Form1
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim MYNT As New myprocess.MyProcess()
-        MYNT.PrintDoc()
+        Dim obseLoader As New myprocess.MyProcess()
+        obseLoader.PrintDoc()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim MYNT2 As New myprocess.MyProcess2()
-        MYNT2.PrintDoc()
+        Dim oblivion As New myprocess.MyProcess2()
+        oblivion.PrintDoc()
     End Sub
 
     ''' <summary>
-    ''' This handles Button3 ("Launch OBMM"). Handler names and button numbers differ here, and only
-    ''' the Handles clause decides which button runs which process.
+    ''' This handles Button3 ("Launch OBMM").
     ''' </summary>
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim MYNT5 As New myprocess.MyProcess5()
-        MYNT5.PrintDoc()
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        Dim modManager As New myprocess.MyProcess5()
+        modManager.PrintDoc()
     End Sub
 
     ''' <summary>
     ''' This handles Button4, the ini backup button.
     ''' </summary>
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        Dim MYNT6 As New myprocess.Test()
-        MYNT6.Main()
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        Dim iniBackup As New myprocess.Test()
+        iniBackup.Main()
     End Sub
 
-    ''' <summary>
-    ''' This handles Button5.
-    ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
-        Dim MYNT3 As New myprocess.MyProcess3()
-        MYNT3.PrintDoc()
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        Dim csObse As New myprocess.MyProcess3()
+        csObse.PrintDoc()
     End Sub
 
-    ''' <summary>
-    ''' This handles Button6.
-    ''' </summary>
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
-        Dim MYNT4 As New myprocess.MyProcess4()
-        MYNT4.PrintDoc()
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        Dim constructionSet As New myprocess.MyProcess4()
+        constructionSet.PrintDoc()
     End Sub
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
@@ -103,34 +96,34 @@ Public Class Form1
     ''' This runs on every keystroke and on assignment from code, so each change is written to
     ''' settings at once.
     ''' </summary>
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text1.TextChanged
+    Private Sub Text1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text1.TextChanged
         My.Settings.obpath = Me.Text1.Text
         My.Settings.Save()
     End Sub
 
-    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text2.TextChanged
+    Private Sub Text2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text2.TextChanged
         My.Settings.ispath = Me.Text2.Text
         My.Settings.Save()
     End Sub
 
-    Private Sub TextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text3.TextChanged
+    Private Sub Text3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text3.TextChanged
         My.Settings.OCMpath = Me.Text3.Text
         My.Settings.Save()
     End Sub
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
-        Dim MYNT10 As New myprocess.MyProcess10()
-        MYNT10.PrintDoc()
+        Dim incrementalSaver As New myprocess.MyProcess10()
+        incrementalSaver.PrintDoc()
     End Sub
 
     Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
-        Dim MYNT11 As New myprocess.MyProcess11()
-        MYNT11.PrintDoc()
+        Dim characterManager As New myprocess.MyProcess11()
+        characterManager.PrintDoc()
     End Sub
 
     Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
-        Dim MYNT12 As New myprocess.MyProcess12()
-        MYNT12.PrintDoc()
+        Dim oblivionLauncher As New myprocess.MyProcess12()
+        oblivionLauncher.PrintDoc()
     End Sub
 
     Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click

@@ -90,8 +90,8 @@ End Module
 Module ChildProcess
     Function Main(args As String()) As Integer
         Launcher.Text1.Text = args(0)
-        Dim MYNT As New vbobse.myprocess.MyProcess()
-        MYNT.PrintDoc()
+        Dim obseLoader As New vbobse.myprocess.MyProcess()
+        obseLoader.PrintDoc()
         Return 1
     End Function
 End Module
