@@ -38,12 +38,12 @@ Public Class Form1
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim obseLoader As New myprocess.MyProcess()
-        obseLoader.PrintDoc()
+        obseLoader.Launch()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim oblivion As New myprocess.MyProcess2()
-        oblivion.PrintDoc()
+        oblivion.Launch()
     End Sub
 
     ''' <summary>
@@ -51,7 +51,7 @@ Public Class Form1
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim modManager As New myprocess.MyProcess5()
-        modManager.PrintDoc()
+        modManager.Launch()
     End Sub
 
     ''' <summary>
@@ -64,12 +64,12 @@ Public Class Form1
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim csObse As New myprocess.MyProcess3()
-        csObse.PrintDoc()
+        csObse.Launch()
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Dim constructionSet As New myprocess.MyProcess4()
-        constructionSet.PrintDoc()
+        constructionSet.Launch()
     End Sub
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
@@ -113,17 +113,17 @@ Public Class Form1
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         Dim incrementalSaver As New myprocess.MyProcess10()
-        incrementalSaver.PrintDoc()
+        incrementalSaver.Launch()
     End Sub
 
     Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         Dim characterManager As New myprocess.MyProcess11()
-        characterManager.PrintDoc()
+        characterManager.Launch()
     End Sub
 
     Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         Dim oblivionLauncher As New myprocess.MyProcess12()
-        oblivionLauncher.PrintDoc()
+        oblivionLauncher.Launch()
     End Sub
 
     Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click

@@ -91,7 +91,7 @@ Module ChildProcess
     Function Main(args As String()) As Integer
         Launcher.Text1.Text = args(0)
         Dim obseLoader As New vbobse.myprocess.MyProcess()
-        obseLoader.PrintDoc()
+        obseLoader.Launch()
         Return 1
     End Function
 End Module

@@ -15,7 +15,7 @@ Public Class LaunchTests
         Dim log As String = Path.Combine(NewFolder(), "started.log")
         Environment.SetEnvironmentVariable("OBLIVION_STAND_IN_LOG", log)
         Launcher.Text2.Text = StandInFolder()
-        Dim messages As List(Of String) = MessagesShownBy(Sub() Call New vbobse.myprocess.MyProcess10().PrintDoc())
+        Dim messages As List(Of String) = MessagesShownBy(Sub() Call New vbobse.myprocess.MyProcess10().Launch())
         Assert.Empty(messages)
         Assert.Equal({"incrementalsaver.exe"}, StandInsStarted(log))
     End Sub
@@ -25,7 +25,7 @@ Public Class LaunchTests
         Dim log As String = Path.Combine(NewFolder(), "started.log")
         Environment.SetEnvironmentVariable("OBLIVION_STAND_IN_LOG", log)
         Launcher.Text2.Text = NewFolder()
-        Dim messages As List(Of String) = MessagesShownBy(Sub() Call New vbobse.myprocess.MyProcess10().PrintDoc())
+        Dim messages As List(Of String) = MessagesShownBy(Sub() Call New vbobse.myprocess.MyProcess10().Launch())
         Assert.Single(messages)
         Assert.EndsWith(". Check the file path and that you have the program installed.", messages(0))
         Assert.False(File.Exists(log))

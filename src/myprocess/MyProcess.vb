@@ -4,7 +4,7 @@ Public Class MyProcess
     Private ERROR_FILE_NOT_FOUND As Integer = 2
 
     Private ERROR_ACCESS_DENIED As Integer = 5
-    Public Sub PrintDoc()
+    Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
             Dim x As String = Form1.Text1.Text
@@ -27,7 +27,7 @@ Public Class MyProcess
     End Sub
     Public Shared Sub Main()
         Dim myProcesses As MyProcess = New MyProcess()
-        myProcesses.PrintDoc()
+        myProcesses.Launch()
     End Sub
 End Class
 
@@ -35,7 +35,7 @@ Public Class MyProcess10
     Private ERROR_FILE_NOT_FOUND As Integer = 2
 
     Private ERROR_ACCESS_DENIED As Integer = 5
-    Public Sub PrintDoc()
+    Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
             Dim x As String = Form1.Text2.Text
@@ -56,14 +56,14 @@ Public Class MyProcess10
     End Sub
     Public Shared Sub Main()
         Dim myProcesses As MyProcess10 = New MyProcess10()
-        myProcesses.PrintDoc()
+        myProcesses.Launch()
     End Sub
 End Class
 Public Class MyProcess11
     Private ERROR_FILE_NOT_FOUND As Integer = 2
 
     Private ERROR_ACCESS_DENIED As Integer = 5
-    Public Sub PrintDoc()
+    Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
             Dim x As String = Form1.Text3.Text
@@ -84,7 +84,7 @@ Public Class MyProcess11
     End Sub
     Public Shared Sub Main()
         Dim myProcesses As MyProcess11 = New MyProcess11()
-        myProcesses.PrintDoc()
+        myProcesses.Launch()
     End Sub
 End Class
 
@@ -92,7 +92,7 @@ Public Class MyProcess12
     Private ERROR_FILE_NOT_FOUND As Integer = 2
 
     Private ERROR_ACCESS_DENIED As Integer = 5
-    Public Sub PrintDoc()
+    Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
             Dim x As String = Form1.Text1.Text
@@ -116,7 +116,7 @@ Public Class MyProcess12
 
     Public Shared Sub Main()
         Dim myProcesses As MyProcess12 = New MyProcess12()
-        myProcesses.PrintDoc()
+        myProcesses.Launch()
     End Sub
 End Class
 
@@ -124,7 +124,7 @@ Public Class MyProcess2
     Private ERROR_FILE_NOT_FOUND As Integer = 2
 
     Private ERROR_ACCESS_DENIED As Integer = 5
-    Public Sub PrintDoc()
+    Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
             Dim x As String = Form1.Text1.Text
@@ -147,7 +147,7 @@ Public Class MyProcess2
     End Sub
     Public Shared Sub Main()
         Dim myProcesses As MyProcess2 = New MyProcess2()
-        myProcesses.PrintDoc()
+        myProcesses.Launch()
     End Sub
 End Class
 
@@ -155,7 +155,7 @@ Public Class MyProcess3
     Private ERROR_FILE_NOT_FOUND As Integer = 2
 
     Private ERROR_ACCESS_DENIED As Integer = 5
-    Public Sub PrintDoc()
+    Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
             Dim x As String = Form1.Text1.Text
@@ -178,7 +178,7 @@ Public Class MyProcess3
     End Sub
     Public Shared Sub Main()
         Dim myProcesses As MyProcess3 = New MyProcess3()
-        myProcesses.PrintDoc()
+        myProcesses.Launch()
     End Sub
 End Class
 
@@ -186,7 +186,7 @@ Public Class MyProcess4
     Private ERROR_FILE_NOT_FOUND As Integer = 2
 
     Private ERROR_ACCESS_DENIED As Integer = 5
-    Public Sub PrintDoc()
+    Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
             Dim x As String = Form1.Text1.Text
@@ -209,7 +209,7 @@ Public Class MyProcess4
     End Sub
     Public Shared Sub Main()
         Dim myProcesses As MyProcess4 = New MyProcess4()
-        myProcesses.PrintDoc()
+        myProcesses.Launch()
     End Sub
 End Class
 
@@ -217,7 +217,7 @@ Public Class MyProcess5
     Private ERROR_FILE_NOT_FOUND As Integer = 2
 
     Private ERROR_ACCESS_DENIED As Integer = 5
-    Public Sub PrintDoc()
+    Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
             Dim x As String = Form1.Text1.Text
@@ -240,7 +240,7 @@ Public Class MyProcess5
     End Sub
     Public Shared Sub Main()
         Dim myProcesses As MyProcess5 = New MyProcess5()
-        myProcesses.PrintDoc()
+        myProcesses.Launch()
     End Sub
 End Class
 End Namespace
