@@ -7,8 +7,7 @@ Public Class MyProcess
     Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
-            Dim x As String = Form1.Text1.Text
-            process1.StartInfo.FileName = x + "\obse_loader.exe"
+            process1.StartInfo.FileName = Form1.Text1.Text + "\obse_loader.exe"
             process1.StartInfo.CreateNoWindow = False
             process1.Start()
             End
@@ -38,8 +37,7 @@ Public Class MyProcess10
     Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
-            Dim x As String = Form1.Text2.Text
-            process1.StartInfo.FileName = x + "\incrementalsaver.exe"
+            process1.StartInfo.FileName = Form1.Text2.Text + "\incrementalsaver.exe"
             process1.StartInfo.CreateNoWindow = False
             process1.Start()
         Catch ex As Win32Exception
@@ -66,8 +64,7 @@ Public Class MyProcess11
     Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
-            Dim x As String = Form1.Text3.Text
-            process1.StartInfo.FileName = x + "\OblivionCharacterManager.exe"
+            process1.StartInfo.FileName = Form1.Text3.Text + "\OblivionCharacterManager.exe"
             process1.StartInfo.CreateNoWindow = False
             process1.Start()
         Catch ex As Win32Exception
@@ -95,8 +92,7 @@ Public Class MyProcess12
     Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
-            Dim x As String = Form1.Text1.Text
-            process1.StartInfo.FileName = x + "\OblivionLauncher.exe"
+            process1.StartInfo.FileName = Form1.Text1.Text + "\OblivionLauncher.exe"
             process1.StartInfo.CreateNoWindow = False
             process1.Start()
             End
@@ -127,8 +123,7 @@ Public Class MyProcess2
     Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
-            Dim x As String = Form1.Text1.Text
-            process1.StartInfo.FileName = x + "\Oblivion.exe"
+            process1.StartInfo.FileName = Form1.Text1.Text + "\Oblivion.exe"
             process1.StartInfo.CreateNoWindow = False
             process1.Start()
             End
@@ -158,8 +153,7 @@ Public Class MyProcess3
     Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
-            Dim x As String = Form1.Text1.Text
-            process1.StartInfo.FileName = x + "\csobse.bat"
+            process1.StartInfo.FileName = Form1.Text1.Text + "\csobse.bat"
             process1.StartInfo.CreateNoWindow = False
             process1.Start()
             End
@@ -189,8 +183,7 @@ Public Class MyProcess4
     Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
-            Dim x As String = Form1.Text1.Text
-            process1.StartInfo.FileName = x + "\TESConstructionSet.exe"
+            process1.StartInfo.FileName = Form1.Text1.Text + "\TESConstructionSet.exe"
             process1.StartInfo.CreateNoWindow = False
             process1.Start()
             End
@@ -220,8 +213,7 @@ Public Class MyProcess5
     Public Sub Launch()
         Dim process1 As Process = New Process()
         Try
-            Dim x As String = Form1.Text1.Text
-            process1.StartInfo.FileName = x + "\OblivionModManager.exe"
+            process1.StartInfo.FileName = Form1.Text1.Text + "\OblivionModManager.exe"
             process1.StartInfo.CreateNoWindow = False
             process1.Start()
             End

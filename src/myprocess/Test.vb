@@ -23,10 +23,10 @@ Public Class Test
             ' Copy Oblivion Ini file
             File.Copy(endPath, savepath, True)
             Console.WriteLine("{0} copied to {1}", endPath, savepath)
-            Dim lol As MsgBoxResult = MsgBox("Oblivion.ini Backed Up")
+            MsgBox("Oblivion.ini Backed Up")
 
         Catch
-            Dim lol As MsgBoxResult = MsgBox("Whoops Copy failed check the paths")
+            MsgBox("Whoops Copy failed check the paths")
         End Try
     End Sub
 
