@@ -3,9 +3,9 @@ Namespace myprocess
 Public Class Test
 
     Public Sub Main()
-        Dim startPath As String, endPath As String
+        Dim startPath As String, iniFile As String
         Dim currdir As String = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
-        endPath = Form1.Text4.Text & "\Oblivion.ini"
+        iniFile = Form1.Text4.Text & "\Oblivion.ini"
         Dim curr_date As String = DateString()
         Dim curr_time As String = TimeString()
         Dim savepath As String = Form1.Text4.Text & "\" & curr_date & "Oblivion.obsebak"
@@ -21,8 +21,8 @@ Public Class Test
 
 
             ' Copy Oblivion Ini file
-            File.Copy(endPath, savepath, True)
-            Console.WriteLine("{0} copied to {1}", endPath, savepath)
+            File.Copy(iniFile, savepath, True)
+            Console.WriteLine("{0} copied to {1}", iniFile, savepath)
             MsgBox("Oblivion.ini Backed Up")
 
         Catch
